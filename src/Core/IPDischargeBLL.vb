@@ -1,0 +1,6 @@
+Namespace Cylaza.Sysatro.CAS.Core
+
+    Public Class IPDischargeBLL
+    End Class
+
+End Namespace
