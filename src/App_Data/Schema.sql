@@ -53,3 +53,24 @@ CREATE TABLE OpVisitSummary (
     Osn_ReviewDate DATE,
     UNIQUE (Osn_PtNo, Osn_VisitNo, Osn_DoCode)
 );
+
+-- The results recorded for a visit, read by the page's GetOPLabResults and GetOPRadiologyResults.
+CREATE TABLE LabResult (
+    Lr_SlNo INTEGER PRIMARY KEY,
+    Lr_PtNo TEXT NOT NULL,
+    Lr_VisitNo TEXT NOT NULL,
+    Lr_DoCode TEXT NOT NULL,
+    Lr_TestName TEXT NOT NULL,
+    Lr_Result TEXT,
+    Lr_Unit TEXT,
+    Lr_NormalRange TEXT
+);
+
+CREATE TABLE RadiologyReport (
+    Rr_SlNo INTEGER PRIMARY KEY,
+    Rr_PtNo TEXT NOT NULL,
+    Rr_VisitNo TEXT NOT NULL,
+    Rr_DoCode TEXT NOT NULL,
+    Rr_StudyName TEXT NOT NULL,
+    Rr_Report TEXT
+);

@@ -214,6 +214,7 @@ Public Class EMR_OpVisitSummaryDynView
             End If
 
             DivVisitSumm.InnerHtml = sbSummHtml.ToString()
+            Session("OpVisitSummHtml") = DivVisitSumm.InnerHtml
             DivApproved.InnerHtml = sbdoctorSigndocHtml.ToString()
 
 
@@ -314,6 +315,53 @@ Public Class EMR_OpVisitSummaryDynView
             Return Nothing
         End Try
     End Function
+    ''the page's script asks these three after it loads
+    <WebMethod(EnableSession:=True)>
+    <ScriptMethod(UseHttpGet:=True)>
+    Public Shared Function GetOPVisitSummary(ByVal OPIP As String) As String
+        Return HttpContext.Current.Session("OpVisitSummHtml")
+    End Function
+
+    <WebMethod()>
+    <ScriptMethod(UseHttpGet:=True)>
+    Public Shared Function GetOPLabResults(ByVal pt_no As String, ByVal VisitNo As String, ByVal DoCode As String) As String
+        Return GenarateInvestigationHtml("Lab Results", Function() New InvestigationBLL().GetOpLabResults(pt_no, VisitNo, DoCode))
+    End Function
+
+    <WebMethod()>
+    <ScriptMethod(UseHttpGet:=True)>
+    Public Shared Function GetOPRadiologyResults(ByVal pt_no As String, ByVal VisitNo As String, ByVal DoCode As String) As String
+        Return GenarateInvestigationHtml("Radiology Results", Function() New InvestigationBLL().GetOpRadiologyResults(pt_no, VisitNo, DoCode))
+    End Function
+
+    ''a heading and a table of the results, or "" when there are none
+    Private Shared Function GenarateInvestigationHtml(ByVal Heading As String, ByVal GetResults As Func(Of DataTable)) As String
+        Dim sbHtml As New StringBuilder
+        Try
+            Dim DtResults As DataTable = GetResults()
+            If DtResults.Rows.Count > 0 Then
+                sbHtml.AppendLine("<p Class='DisHead'>" & Heading & "</p>")
+                sbHtml.AppendLine("<table width='100%' class='CommonTable TableData' style='padding: 1px;'><tbody><tr>")
+                For Each Col As DataColumn In DtResults.Columns
+                    sbHtml.AppendLine("<td bgcolor='#F5F5F5'>" & Col.ColumnName & "</td>")
+                Next
+                sbHtml.AppendLine("</tr>")
+                For Each Row As DataRow In DtResults.Rows
+                    sbHtml.AppendLine("<tr>")
+                    For Each Value As Object In Row.ItemArray
+                        sbHtml.AppendLine("<td style='white-space: pre-wrap;'>" & Value.ToString() & "</td>")
+                    Next
+                    sbHtml.AppendLine("</tr>")
+                Next
+                sbHtml.AppendLine("</tbody></table>")
+            End If
+        Catch ex As Exception
+            Dim gF As New GenFunction
+            gF.AddToLogFile("Method : " & Heading & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+        End Try
+        Return sbHtml.ToString()
+    End Function
+
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not IsPostBack Then
 
