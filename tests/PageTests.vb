@@ -87,6 +87,7 @@ Public Class PageTests
         Dim Html As String = GetPage(Cookies, "Pt_no=P001&VisitNo=V1&DoCode=D01")
         Dim Summary As String = CallMethod(Cookies, "GetOPVisitSummary", "OPIP=")
         Assert.Contains("Fever for three days", Summary)
+        Assert.Equal(Text.RegularExpressions.Regex.Matches(Summary, "<div").Count, Text.RegularExpressions.Regex.Matches(Summary, "</div>").Count)
         Assert.Contains("<div id=""DivVisitSumm"" style=""width: 100%; padding: 0px; float: right;"">" & Summary & "</div>", Html)
     End Sub
 

@@ -197,6 +197,7 @@ Public Class EMR_OpVisitSummaryDynView
                     End If
 
                 Next
+                sbSummHtml.AppendLine("</div>")
 
                 'To add doctor name and signature
 
