@@ -52,6 +52,18 @@ Public Class PageTests
     End Sub
 
     <Fact>
+    Public Sub TextWithMarkupCharactersAndNoSalutation_AreShownAsWritten()
+        Site.Sql("INSERT INTO Patient (PT_NO, PTC_PTNAME, PTC_SEX, PTC_DOB, PTC_LOADD1, PTC_MOBILE) VALUES ('P002', 'Ann Lee', 'F', '1990-01-01', 'Flat 3 <Block B>', '98400 12345');" &
+                 " INSERT INTO OpVisitSummary (Osn_PtNo, Osn_VisitNo, Osn_DoCode, Osn_Complaints) VALUES ('P002', 'V1', 'D01', 'Sugar <140 & BP >90');" &
+                 " INSERT INTO LabResult (Lr_PtNo, Lr_VisitNo, Lr_DoCode, Lr_TestName, Lr_Result) VALUES ('P002', 'V1', 'D01', 'CRP', '<5');")
+        Dim Html As String = GetPage(SignIn(), "Pt_no=P002&VisitNo=V1&DoCode=D01")
+        Assert.Contains("<strong>ANN LEE</strong>", Html)
+        Assert.Contains("<strong>Flat 3 &lt;Block B&gt;,</strong>", Html)
+        Assert.Contains(">Sugar &lt;140 &amp; BP &gt;90 </p>", Html)
+        Assert.Contains(">&lt;5</td>", CallMethod(New CookieContainer, "GetOPLabResults", "pt_no=P002&VisitNo=V1&DoCode=D01"))
+    End Sub
+
+    <Fact>
     Public Sub VisitWithoutSummary_ShowsNotPrepared()
         Dim Html As String = GetPage(SignIn(), "Pt_no=P001&VisitNo=V3&DoCode=D01")
         Assert.Contains("<div class='cssNoContent'>Visit summary not prepared</div>", Html)

@@ -182,7 +182,7 @@ Public Class EMR_OpVisitSummaryDynView
 
                     If DtVisitSumm.Rows(0).Item(colname).ToString.Trim() <> "" Then
 
-                        sbSummHtml.AppendLine("<p Class='DisHead''>" & tmpcodeDep.Rows(i)("OTC_DISPLAYDESC") & "</p>")
+                        sbSummHtml.AppendLine("<p Class='DisHead''>" & HttpUtility.HtmlEncode(tmpcodeDep.Rows(i)("OTC_DISPLAYDESC").ToString) & "</p>")
 
 
                         If tmpcodeDep.Rows(i)("OTC_TEXTTYPE") = "D" Then
@@ -190,7 +190,7 @@ Public Class EMR_OpVisitSummaryDynView
                             Dim DateString As String = DateFormat.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                             sbSummHtml.AppendLine("<p style='text-align:justify;white-space: pre-wrap;word-break: break-word;'>" & DateString.ToString() & " </p>")
                         Else
-                            sbSummHtml.AppendLine("<p style='text-align:justify;white-space: pre-wrap;word-break: break-word;'>" & DtVisitSumm.Rows(0).Item(colname).ToString() & " </p>")
+                            sbSummHtml.AppendLine("<p style='text-align:justify;white-space: pre-wrap;word-break: break-word;'>" & HttpUtility.HtmlEncode(DtVisitSumm.Rows(0).Item(colname).ToString()) & " </p>")
                         End If
 
 
@@ -268,7 +268,7 @@ Public Class EMR_OpVisitSummaryDynView
                 StrPrevAdv = (StrPrevAdv + "<td bgcolor='#F5F5F5'>Gender / Age</td>")
                 If ((Not IsDBNull(dtPatientDetail.Rows(0).Item("PTC_SEX")) And _
                             Not IsDBNull(dtPatientDetail.Rows(0).Item("PtAge")))) Then
-                    StrPrevAdv = StrPrevAdv + "<td><strong>" & dtPatientDetail.Rows(0).Item("PTC_SEX") & " / " & dtPatientDetail.Rows(0).Item("PtAge").ToString + " </strong></td>"
+                    StrPrevAdv = StrPrevAdv + "<td><strong>" & HttpUtility.HtmlEncode(dtPatientDetail.Rows(0).Item("PTC_SEX").ToString) & " / " & dtPatientDetail.Rows(0).Item("PtAge").ToString + " </strong></td>"
                 Else
                     StrPrevAdv = StrPrevAdv + ("<td><strong></strong></td>")
                 End If
@@ -278,8 +278,8 @@ Public Class EMR_OpVisitSummaryDynView
                 ' Name
                 StrPrevAdv = (StrPrevAdv + "<td width='10%' bgcolor='#F5F5F5'>Patient Name</td>")
                 If (Not IsDBNull(dtPatientDetail.Rows(0).Item("PTC_PTNAME"))) Then
-                    StrPrevAdv = StrPrevAdv + "<td width='37%'><strong>" & IIf(IsDBNull(dtPatientDetail.Rows(0).Item("Salutation")), "", _
-                        (Replace(CType(dtPatientDetail.Rows(0).Item("Salutation"), String), ".", "") + ".")) & dtPatientDetail.Rows(0).Item("PTC_PTNAME").ToString.ToUpper & "</strong></td>"
+                    StrPrevAdv = StrPrevAdv + "<td width='37%'><strong>" & HttpUtility.HtmlEncode(If(IsDBNull(dtPatientDetail.Rows(0).Item("Salutation")), "", _
+                        (Replace(CType(dtPatientDetail.Rows(0).Item("Salutation"), String), ".", "") + ".")) & dtPatientDetail.Rows(0).Item("PTC_PTNAME").ToString.ToUpper) & "</strong></td>"
                 Else
                     StrPrevAdv = (StrPrevAdv + "<td width='37%'><strong></strong></td>")
                 End If
@@ -287,7 +287,7 @@ Public Class EMR_OpVisitSummaryDynView
 
                 StrPrevAdv = (StrPrevAdv + "<td bgcolor='#F5F5F5' class='style1'>Phone No</td>")
                 If (Not IsDBNull(dtPatientDetail.Rows(0).Item("PTC_LOPHONE"))) Then
-                    StrPrevAdv = StrPrevAdv + " <td><strong>" & dtPatientDetail.Rows(0).Item("PTC_LOPHONE") & "</strong></td>"
+                    StrPrevAdv = StrPrevAdv + " <td><strong>" & HttpUtility.HtmlEncode(dtPatientDetail.Rows(0).Item("PTC_LOPHONE").ToString) & "</strong></td>"
                 Else
                     StrPrevAdv = (StrPrevAdv + " <td><strong></strong></td>")
                 End If
@@ -295,14 +295,14 @@ Public Class EMR_OpVisitSummaryDynView
 
                 StrPrevAdv = (StrPrevAdv + " <tr>")
                 StrPrevAdv = (StrPrevAdv + "<td bgcolor='#F5F5F5' class='style1'>Address</td>")
-                StrPrevAdv = StrPrevAdv + " <td><strong>" & IIf(IsDBNull(dtPatientDetail.Rows(0).Item("PTC_LOADD1")), "", dtPatientDetail.Rows(0).Item("PTC_LOADD1") & ",")
+                StrPrevAdv = StrPrevAdv + " <td><strong>" & IIf(IsDBNull(dtPatientDetail.Rows(0).Item("PTC_LOADD1")), "", HttpUtility.HtmlEncode(dtPatientDetail.Rows(0).Item("PTC_LOADD1").ToString) & ",")
 
-                StrPrevAdv = StrPrevAdv + "" & IIf(IsDBNull(dtPatientDetail.Rows(0).Item("PTC_LOADD2")), "", dtPatientDetail.Rows(0).Item("PTC_LOADD2") & ",")
-                StrPrevAdv = StrPrevAdv + "" & IIf(IsDBNull(dtPatientDetail.Rows(0).Item("PTC_LOADD3")), "", dtPatientDetail.Rows(0).Item("PTC_LOADD3")) & "</strong></td>"
+                StrPrevAdv = StrPrevAdv + "" & IIf(IsDBNull(dtPatientDetail.Rows(0).Item("PTC_LOADD2")), "", HttpUtility.HtmlEncode(dtPatientDetail.Rows(0).Item("PTC_LOADD2").ToString) & ",")
+                StrPrevAdv = StrPrevAdv + "" & IIf(IsDBNull(dtPatientDetail.Rows(0).Item("PTC_LOADD3")), "", HttpUtility.HtmlEncode(dtPatientDetail.Rows(0).Item("PTC_LOADD3").ToString)) & "</strong></td>"
 
                 StrPrevAdv = (StrPrevAdv + "<td bgcolor='#F5F5F5' class='style1'>Mobile No</td>")
                 If (Not IsDBNull(dtPatientDetail.Rows(0).Item("PTC_MOBILE"))) Then
-                    StrPrevAdv = StrPrevAdv + " <td><strong>" & dtPatientDetail.Rows(0).Item("PTC_MOBILE") & "</strong></td>"
+                    StrPrevAdv = StrPrevAdv + " <td><strong>" & HttpUtility.HtmlEncode(dtPatientDetail.Rows(0).Item("PTC_MOBILE").ToString) & "</strong></td>"
                 Else
                     StrPrevAdv = (StrPrevAdv + " <td><strong></strong></td>")
                 End If
@@ -350,7 +350,7 @@ Public Class EMR_OpVisitSummaryDynView
                 For Each Row As DataRow In DtResults.Rows
                     sbHtml.AppendLine("<tr>")
                     For Each Value As Object In Row.ItemArray
-                        sbHtml.AppendLine("<td style='white-space: pre-wrap;'>" & Value.ToString() & "</td>")
+                        sbHtml.AppendLine("<td style='white-space: pre-wrap;'>" & HttpUtility.HtmlEncode(Value.ToString()) & "</td>")
                     Next
                     sbHtml.AppendLine("</tr>")
                 Next
