@@ -29,66 +29,54 @@ Namespace ASP
 
         Protected Overrides ReadOnly Property SupportAutoEvents() As Boolean
             Get
-                Dim result As Boolean = False
-                Return result
+                Return False
             End Get
         End Property
 
         <DebuggerNonUserCode()>
         Private Function __BuildControl__control2() As HtmlTitle
-            Dim result As HtmlTitle
             Dim ctrl As HtmlTitle = New HtmlTitle()
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControl__control3() As HtmlLink
-            Dim result As HtmlLink
             Dim ctrl As HtmlLink = New HtmlLink()
             ctrl.Href = "../CSS/StyleReport.css"
             CType(ctrl, IAttributeAccessor).SetAttribute("rel", "stylesheet")
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "text/css")
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControl__control4() As HtmlLink
-            Dim result As HtmlLink
             Dim ctrl As HtmlLink = New HtmlLink()
             ctrl.Href = "../CSS/EMRPatientRecord.css"
             CType(ctrl, IAttributeAccessor).SetAttribute("rel", "Stylesheet")
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "text/css")
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControl__control5() As HtmlLink
-            Dim result As HtmlLink
             Dim ctrl As HtmlLink = New HtmlLink()
             ctrl.Href = "../css/EMRStyle.css"
             CType(ctrl, IAttributeAccessor).SetAttribute("rel", "stylesheet")
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "text/css")
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControl__control6() As HtmlLink
-            Dim result As HtmlLink
             Dim ctrl As HtmlLink = New HtmlLink()
             ctrl.Href = "../CSS/jquery.datetimepicker.css"
             CType(ctrl, IAttributeAccessor).SetAttribute("rel", "stylesheet")
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "text/css")
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlHead1() As HtmlHead
-            Dim result As HtmlHead
             Dim ctrl As HtmlHead = New HtmlHead("head")
             Head1 = ctrl
             ctrl.ID = "Head1"
@@ -105,8 +93,7 @@ Namespace ASP
             link4 = __BuildControl__control6()
             parser.AddParsedSubObject(link4)
             ctrl.SetRenderMethodDelegate(New RenderMethod(AddressOf __RenderHead1))
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         Private Sub __RenderHead1(ByVal __w As HtmlTextWriter, ByVal parameterContainer As Control)
@@ -136,29 +123,24 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlhdnOsnSlno() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
             hdnOsnSlno = ctrl
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
             ctrl.ID = "hdnOsnSlno"
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlhdndivHeight() As HtmlInputHidden
-            Dim result As HtmlInputHidden
             Dim ctrl As HtmlInputHidden = New HtmlInputHidden()
             hdndivHeight = ctrl
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "hidden")
             ctrl.ID = "hdndivHeight"
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlimgPrint() As HtmlImage
-            Dim result As HtmlImage
             Dim ctrl As HtmlImage = New HtmlImage()
             imgPrint = ctrl
             ctrl.Src = "../Img/Icon_Print.jpg"
@@ -166,13 +148,11 @@ Namespace ASP
             CType(ctrl, IAttributeAccessor).SetAttribute("title", "Print Report")
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "border: none;")
             ctrl.ID = "imgPrint"
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlimgbtnclose() As HtmlImage
-            Dim result As HtmlImage
             Dim ctrl As HtmlImage = New HtmlImage()
             imgbtnclose = ctrl
             ctrl.ID = "imgbtnclose"
@@ -181,13 +161,11 @@ Namespace ASP
             ctrl.Src = "../img/Icon_Close.jpg"
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "border: none;")
             CType(ctrl, IAttributeAccessor).SetAttribute("onclick", "")
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControldivTools1() As HtmlGenericControl
-            Dim result As HtmlGenericControl
             Dim ctrl As HtmlGenericControl = New HtmlGenericControl("div")
             divTools1 = ctrl
             ctrl.ID = "divTools1"
@@ -202,39 +180,33 @@ Namespace ASP
             closeImage = __BuildControlimgbtnclose()
             parser.AddParsedSubObject(closeImage)
             parser.AddParsedSubObject(New LiteralControl("</a>" & vbCrLf & "    "))
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlDivVisitSumm() As HtmlGenericControl
-            Dim result As HtmlGenericControl
             Dim ctrl As HtmlGenericControl = New HtmlGenericControl("div")
             DivVisitSumm = ctrl
             ctrl.ID = "DivVisitSumm"
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; padding: 0px; float: right;")
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlDivApproved() As HtmlGenericControl
-            Dim result As HtmlGenericControl
             Dim ctrl As HtmlGenericControl = New HtmlGenericControl("div")
             DivApproved = ctrl
             ctrl.ID = "DivApproved"
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; padding: 0px; float: left;")
             Dim parser As IParserAccessor = ctrl
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
         Private Function __BuildControlfrmDisSummary() As HtmlForm
-            Dim result As HtmlForm
             Dim ctrl As HtmlForm = New HtmlForm()
             frmDisSummary = ctrl
             ctrl.ID = "frmDisSummary"
@@ -257,8 +229,7 @@ Namespace ASP
             approved = __BuildControlDivApproved()
             parser.AddParsedSubObject(approved)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
-            result = ctrl
-            Return result
+            Return ctrl
         End Function
 
         <DebuggerNonUserCode()>
@@ -287,8 +258,7 @@ Namespace ASP
 
         <DebuggerNonUserCode()>
         Public Overrides Function GetTypeHashCode() As Integer
-            Dim result As Integer = -1545688708
-            Return result
+            Return -1545688708
         End Function
 
         <DebuggerNonUserCode()>
