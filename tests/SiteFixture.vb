@@ -24,11 +24,11 @@ Public Class SiteFixture
         Info.EnvironmentVariables("PORT") = Port.ToString()
         Info.EnvironmentVariables("NO_BUILD") = "1"
         Site = Process.Start(Info)
-        For Try1 = 1 To 120
+        For Attempt = 1 To 120
             Try
                 Fetch(New CookieContainer, "/Login.aspx").Close()
                 Exit For
-            Catch ex As WebException When Try1 < 120
+            Catch ex As WebException When Attempt < 120
                 Threading.Thread.Sleep(500)
             End Try
         Next
